@@ -1,0 +1,944 @@
+Imports System.Threading
+Imports System.Media
+Imports System.IO
+Imports System.Text
+Imports LibUsbDotNet
+Imports LibUsbDotNet.Main
+''' <summary>
+''' On every tick this form polls the game chosen in ComboBox1, mirrors its values into labels and
+''' writes the controller's notches back. A worker thread exchanges those labels with the USB
+''' controller.
+''' </summary>
+Public Class Form1
+    Const PROCESS_VM_OPERATION As Integer = &H8
+    Const PROCESS_VM_READ As Integer = &H10
+    Const PROCESS_VM_WRITE As Integer = &H20
+    Public Declare Auto Function FindWindow Lib "user32.dll" (ByVal lpClassName As String, ByVal lpWindowName As String) As IntPtr
+    Private Declare Function GetWindowThreadProcessId Lib "user32.dll" (ByVal hwnd As IntPtr, ByRef lpdwProcessId As Integer) As Integer
+    Private Declare Function OpenProcess Lib "kernel32.dll" (ByVal dwDesiredAccess As Integer, ByVal bInheritHandle As Boolean, ByVal dwProcessId As Integer) As IntPtr
+    Private Declare Function ReadProcessMemory Lib "kernel32.dll" (ByVal hProcess As IntPtr, ByVal lpBaseAddress As Long, ByVal lpBuffer As Byte(), ByVal nSize As Integer, ByVal lpNumberOfBytesRead As IntPtr) As Integer
+    Private Declare Function WriteProcessMemory Lib "kernel32" (ByVal lngProcessH As Long, ByVal lpBaseAddress As Long, ByVal lpBuffer As Integer, ByVal nSize As Long, ByVal lpNumberOfBytesWritten As IntPtr) As Long
+    Private Declare Function WriteProcessMemory1 Lib "kernel32" Alias "WriteProcessMemory" (ByVal hProcess As Integer, ByVal lpBaseAddress As Long, ByRef lpBuffer As Integer, ByVal nSize As Integer, ByRef lpNumberOfBytesWritten As Integer) As Integer
+    Private Declare Function WriteProcessMemory2 Lib "kernel32" Alias "WriteProcessMemory" (ByVal hProcess As Integer, ByVal lpBaseAddress As Long, ByRef lpBuffer As Single, ByVal nSize As Integer, ByRef lpNumberOfBytesWritten As Integer) As Single
+    Private Declare Function WriteProcessMemory3 Lib "kernel32" Alias "WriteProcessMemory" (ByVal hProcess As Integer, ByVal lpBaseAddress As Long, ByRef lpBuffer As Long, ByVal nSize As Integer, ByRef lpNumberOfBytesWritten As Integer) As Long
+
+    Dim wooperlooper
+    Dim timememory
+    Dim framememory
+    Dim flowbreaker As Integer
+    Dim shakelimitLeft As Integer
+    Dim shakelimitRight As Integer
+    Dim masconcontrol As Integer
+    Dim brakecontrol As Integer
+    ''' <summary>
+    ''' Each tick starts the USB worker before reading the game, so the controller receives what the
+    ''' labels held from earlier ticks. The labels are the shared state between the two: Label10,
+    ''' Label13, Label105 and the colour of Label28 go out to the controller, and Label89 comes
+    ''' back.
+    ''' </summary>
+    Public Sub Timer1_Tick(sender As Object, e As EventArgs) Handles Timer1.Tick
+
+        Dim T As New Thread(AddressOf ThreadMethod)
+        T.Start() ''Thread関数の開始
+        If ComboBox1.Text = "DPEX" Then
+            Dim caption_text As String = "Qt651QWindowIcon"
+
+            Dim hWnd As IntPtr = FindWindow(caption_text, vbNullString)
+            If hWnd <> IntPtr.Zero Then
+                Label2.Text = "DPEX:contact"
+                Dim target As Integer
+                GetWindowThreadProcessId(hWnd, target)
+                If target <> 0 Then
+                    ' The DPEX branch runs only while the address box is locked by the start
+                    ' button. The address is parsed as hex on every tick.
+                    If TextBox1.Enabled = False Then
+                        ' &H8 is PROCESS_VM_OPERATION, which WriteProcessMemory needs together
+                        ' with PROCESS_VM_WRITE.
+                        Dim hprocess As IntPtr = OpenProcess(&H8 Or PROCESS_VM_READ Or PROCESS_VM_WRITE, False, target)
+                        If hprocess <> IntPtr.Zero Then
+                            ' Every other DPEX address is a fixed offset from the brake address
+                            ' typed in hex: mascon +2, trainfodef +0x634, breakS -0x1EC,
+                            ' breakindicator -0x1FC, atcpresentation -0x1FD, atcfunction -0x200,
+                            ' door -0x201, emrbrakevave -0x204, safetyrelay -0x205, doorearly
+                            ' -0x24A. The addresses are chained, so changing one offset shifts
+                            ' every address derived after it.
+                            Dim breakeaddressM As UInt64 = Convert.ToUInt64(TextBox1.Text, 16)
+                            Dim masconaddressM As UInt64 = breakeaddressM + 2
+                            Dim trainfodefaddress As UInt64 = masconaddressM + &H632 'SU向け
+                            Dim breakSaddress As UInt64 = breakeaddressM - &H1EC
+                            Dim breakindicatoraddress As UInt64 = breakSaddress - &H10
+                            Dim atcpresentationaddress As UInt64 = breakindicatoraddress - &H1
+                            Dim atcfunctionaddress As UInt64 = atcpresentationaddress - &H3
+                            Dim dooraddress As UInt64 = atcfunctionaddress - &H1
+                            Dim emrbrakevaveaddress As UInt64 = dooraddress - &H3
+                            Dim safetyrelayaddress As UInt64 = emrbrakevaveaddress - &H1
+                            Dim doorearlyaddress As UInt64 = safetyrelayaddress - &H45
+                            Dim masconread(0) As Byte
+                            Dim breakeread(0) As Byte
+                            Dim doorearlyread(0) As Byte
+                            Dim safetyread(0) As Byte
+                            Dim dooread(0) As Byte
+                            Dim atcfunread(0) As Byte
+                            Dim atcpreread(0) As Byte
+                            Dim trainfodef(0) As Byte
+                            Dim breakread(0) As Byte
+                            ReadProcessMemory(hprocess, emrbrakevaveaddress, masconread, 1, IntPtr.Zero)
+                            Dim masconHex As String = BitConverter.ToString(masconread).Replace("-", String.Empty)
+                            Dim masconint = CLng("&H" + masconHex)
+
+                            ReadProcessMemory(hprocess, safetyrelayaddress, breakeread, 1, IntPtr.Zero)
+                            Dim breakHex As String = BitConverter.ToString(breakeread).Replace("-", String.Empty)
+                            Dim breakint = CLng("&H" + breakHex)
+
+                            ReadProcessMemory(hprocess, atcfunctionaddress, doorearlyread, 1, IntPtr.Zero)
+                            Dim atcfunHex As String = BitConverter.ToString(doorearlyread).Replace("-", String.Empty)
+                            Dim atcfunint = CLng("&H" + atcfunHex)
+
+                            ReadProcessMemory(hprocess, dooraddress, safetyread, 1, IntPtr.Zero)
+                            Dim atcpreHex As String = BitConverter.ToString(safetyread).Replace("-", String.Empty)
+                            Dim atcpreint = CLng("&H" + atcpreHex)
+
+                            ReadProcessMemory(hprocess, breakindicatoraddress, dooread, 1, IntPtr.Zero)
+                            Dim dooHex As String = BitConverter.ToString(dooread).Replace("-", String.Empty)
+                            Dim dooint = CLng("&H" + dooHex)
+
+                            ReadProcessMemory(hprocess, atcpresentationaddress, atcfunread, 1, IntPtr.Zero)
+                            Dim safetyHex As String = BitConverter.ToString(atcfunread).Replace("-", String.Empty)
+                            Dim safetyint = CLng("&H" + safetyHex)
+
+                            ReadProcessMemory(hprocess, breakSaddress, atcpreread, 1, IntPtr.Zero)
+                            Dim doorearlyHex As String = BitConverter.ToString(atcpreread).Replace("-", String.Empty)
+                            Dim doorearlyint = CLng("&H" + doorearlyHex)
+
+                            ReadProcessMemory(hprocess, doorearlyaddress, breakread, 1, IntPtr.Zero)
+                            Dim breakreadHex As String = BitConverter.ToString(breakread).Replace("-", String.Empty)
+                            Dim breakreadint = CLng("&H" + breakreadHex)
+
+                            ReadProcessMemory(hprocess, trainfodefaddress, trainfodef, 1, IntPtr.Zero)
+                            Dim trainfodefHex As String = BitConverter.ToString(trainfodef).Replace("-", String.Empty)
+                            Dim trainfodefint = CLng("&H" + trainfodefHex)
+
+                            ' Each pair of reads covers two adjacent bytes, with the lower address
+                            ' as the high byte. So l1 is the big-endian 16-bit value at
+                            ' safetyrelayaddress, which sits one byte below emrbrakevaveaddress.
+                            ' l2 and l3 are built the same way at dooraddress and
+                            ' atcpresentationaddress. The buffer and variable names follow the
+                            ' read order, not the content; the address argument decides what each
+                            ' one holds.
+                            Dim l1 As Long = (breakint * 256) + masconint
+                            Dim l2 As Long = (atcpreint * 256) + atcfunint
+                            Dim l3 As Long = (safetyint * 256) + dooint
+                            Dim l4 As Long = doorearlyint
+                            Dim l5 As Long = breakreadint
+                            Dim l6 As Long = trainfodefint
+
+                            Label8.Text = l1
+                            Label9.Text = l2 'ATC現示
+                            Label10.Text = l3
+                            Label11.Text = l4 'ドア
+                            Label12.Text = l6
+                            Label13.Text = l5
+
+                            ' A lit door lamp (YellowGreen) is what ThreadMethod turns into +128
+                            ' on the lamp byte; the colour itself carries the state.
+                            If l4 = 1 Then
+                                Label28.ForeColor = Color.YellowGreen
+                            Else
+                                Label28.ForeColor = Color.Black
+                            End If
+
+                            ' When l1 and l2 differ, Label105 alternates each half second between
+                            ' l1 and 65535. ThreadMethod sends 65535 as 255, 255 because it is
+                            ' above 999. At exactly 0 or 500 ms neither branch runs, and the label
+                            ' keeps its value.
+                            If l1 = l2 Then
+
+                                Label105.Text = l1
+                            Else
+                                Dim dtNow As DateTime = DateTime.Now
+
+                                If dtNow.Millisecond > 0 And dtNow.Millisecond <= 499 Then
+                                    Label105.Text = l1
+                                ElseIf dtNow.Millisecond > 500 And dtNow.Millisecond <= 9999 Then
+                                    Label105.Text = 65535
+                                End If
+                            End If
+
+
+
+                            If Label89.Text = "-" Then
+                            Else
+                                ' Label89 holds the controller report as hex. BitConverter over
+                                ' the whole 6-byte buffer always gives 12 digits, so these
+                                ' Substring calls stay in range once the label is no longer "-".
+                                ' Only word1 and word2 are used.
+                                Dim word1 As String = Label89.Text.Substring(0, 2)
+                                Dim word2 As String = Label89.Text.Substring(2, 2)
+                                Dim word3 As String = Label89.Text.Substring(4, 2)
+                                Dim word4 As String = Label89.Text.Substring(6, 2)
+                                Dim word5 As String = Label89.Text.Substring(8, 2)
+                                Dim word6 As String = Label89.Text.Substring(10, 2)
+
+                                ' Brake codes rise by about 0x1C per notch and map to notches
+                                ' 0..8. Any code not listed, other than "FF", leaves brakecontrol
+                                ' at its last value, and that value is written again.
+                                If word1 = "FF" Then
+                                ElseIf word1 = "1C" Then
+                                    Label14.Text = "0"
+                                    brakecontrol = 0
+                                ElseIf word1 = "38" Then
+                                    Label14.Text = "1"
+                                    brakecontrol = 1
+                                ElseIf word1 = "54" Then
+                                    Label14.Text = "2"
+                                    brakecontrol = 2
+                                ElseIf word1 = "70" Then
+                                    Label14.Text = "3"
+                                    brakecontrol = 3
+                                ElseIf word1 = "8B" Then
+                                    Label14.Text = "4"
+                                    brakecontrol = 4
+                                ElseIf word1 = "A7" Then
+                                    Label14.Text = "5"
+                                    brakecontrol = 5
+                                ElseIf word1 = "C3" Then
+                                    Label14.Text = "6"
+                                    brakecontrol = 6
+                                ElseIf word1 = "DF" Then
+                                    Label14.Text = "7"
+                                    brakecontrol = 7
+                                ElseIf word1 = "FB" Then
+                                    Label14.Text = "8"
+                                    brakecontrol = 8
+                                End If
+
+                                ' Power codes rise by 0x12 per notch up to C6 = 10. D7, E9 and FB
+                                ' are capped by the vehicle value in Label12: 1 allows up to 11, 2
+                                ' allows 12, 3 or 4 allows 13, and any other value allows 10.
+                                If word2 = "FF" Then
+                                ElseIf word2 = "12" Then
+                                    Label16.Text = "0"
+                                    masconcontrol = 0
+                                ElseIf word2 = "24" Then
+                                    Label16.Text = "1"
+                                    masconcontrol = 1
+                                ElseIf word2 = "36" Then
+                                    Label16.Text = "2"
+                                    masconcontrol = 2
+                                ElseIf word2 = "48" Then
+                                    Label16.Text = "3"
+                                    masconcontrol = 3
+                                ElseIf word2 = "5A" Then
+                                    Label16.Text = "4"
+                                    masconcontrol = 4
+                                ElseIf word2 = "6C" Then
+                                    Label16.Text = "5"
+                                    masconcontrol = 5
+                                ElseIf word2 = "7E" Then
+                                    Label16.Text = "6"
+                                    masconcontrol = 6
+                                ElseIf word2 = "90" Then
+                                    Label16.Text = "7"
+                                    masconcontrol = 7
+                                ElseIf word2 = "A2" Then
+                                    Label16.Text = "8"
+                                    masconcontrol = 8
+                                ElseIf word2 = "B4" Then
+                                    Label16.Text = "9"
+                                    masconcontrol = 9
+                                ElseIf word2 = "C6" Then
+                                    Label16.Text = "10"
+                                    masconcontrol = 10
+                                ElseIf word2 = "D7" Then
+                                    If Label12.Text = "1" Or Label12.Text = "2" Or Label12.Text = "3" Or Label12.Text = "4" Then
+                                        Label16.Text = "11"
+                                        masconcontrol = 11
+                                    Else
+                                        Label16.Text = "10"
+                                        masconcontrol = 10
+                                    End If
+                                ElseIf word2 = "E9" Then
+                                    If Label12.Text = "2" Or Label12.Text = "3" Or Label12.Text = "4" Then
+                                        Label16.Text = "12"
+                                        masconcontrol = 12
+                                    ElseIf Label12.Text = "1" Then
+                                        Label16.Text = "11"
+                                        masconcontrol = 11
+                                    Else
+                                        Label16.Text = "10"
+                                        masconcontrol = 10
+                                    End If
+                                ElseIf word2 = "FB" Then
+                                    If Label12.Text = "3" Or Label12.Text = "4" Then
+                                        Label16.Text = "13"
+                                        masconcontrol = 13
+                                    ElseIf Label12.Text = "2" Then
+                                        Label16.Text = "12"
+                                        masconcontrol = 12
+                                    ElseIf Label12.Text = "1" Then
+                                        Label16.Text = "11"
+                                        masconcontrol = 11
+                                    Else
+                                        Label16.Text = "10"
+                                        masconcontrol = 10
+                                    End If
+                                End If
+                                If word2 <> "FF" Then
+                                    ' Only the low byte of masconcontrol is written, so values
+                                    ' stay within 0..13. Code "FF" skips the write and leaves the
+                                    ' game's own value.
+                                    WriteProcessMemory1(hprocess, masconaddressM, masconcontrol, 1, IntPtr.Zero)
+                                End If
+                                If word1 <> "FF" Then
+                                    WriteProcessMemory1(hprocess, breakeaddressM, brakecontrol, 1, IntPtr.Zero)
+                                End If
+                            End If
+                        End If
+                    End If
+                End If
+            Else
+                Label2.Text = "DPEX:404"
+            End If
+
+        ElseIf ComboBox1.Text = "TWRF(A)" OrElse ComboBox1.Text = "TWRF(J)" Then
+            Dim caption_text652 As String = "Qt652QWindowIcon"
+            Dim caption_text5152 As String = "Qt5152QWindowIcon"
+            Dim caption_text653 As String = "Qt653QWindowIcon"
+            Dim caption_text660 As String = "Qt660QWindowIcon"
+            Dim caption_text661 As String = "Qt661QWindowIcon"
+            Dim caption_text662 As String = "Qt662QWindowIcon"
+            Dim caption_text663 As String = "Qt663QWindowIcon"
+
+            Dim hWnd652 As IntPtr = FindWindow(caption_text652, vbNullString)
+            Dim hWnd5152 As IntPtr = FindWindow(caption_text5152, vbNullString)
+            Dim hWnd653 As IntPtr = FindWindow(caption_text653, vbNullString)
+            Dim hWnd660 As IntPtr = FindWindow(caption_text660, vbNullString)
+            Dim hWnd661 As IntPtr = FindWindow(caption_text661, vbNullString)
+            Dim hWnd662 As IntPtr = FindWindow(caption_text662, vbNullString)
+            Dim hWnd663 As IntPtr = FindWindow(caption_text663, vbNullString)
+
+            If hWnd652 <> IntPtr.Zero OrElse hWnd5152 <> IntPtr.Zero OrElse hWnd653 <> IntPtr.Zero OrElse hWnd660 <> IntPtr.Zero OrElse hWnd661 <> IntPtr.Zero OrElse hWnd662 <> IntPtr.Zero OrElse hWnd663 <> IntPtr.Zero Then
+
+                Label2.Text = "TWRF:contact"
+
+
+                Dim target As Integer
+                ' The first class name found, in this order, decides which window's process is
+                ' used and which version text is shown.
+                If hWnd652 <> IntPtr.Zero Then
+                    GetWindowThreadProcessId(hWnd652, target)
+                    Label31.Text = "QtVer  652"
+                ElseIf hWnd5152 <> IntPtr.Zero Then
+                    GetWindowThreadProcessId(hWnd5152, target)
+                    Label31.Text = "QtVer  5152"
+                ElseIf hWnd653 <> IntPtr.Zero Then
+                    GetWindowThreadProcessId(hWnd653, target)
+                    Label31.Text = "QtVer  653"
+                ElseIf hWnd660 <> IntPtr.Zero Then
+                    GetWindowThreadProcessId(hWnd660, target)
+                    Label31.Text = "QtVer  660"
+                ElseIf hWnd661 <> IntPtr.Zero Then
+                    GetWindowThreadProcessId(hWnd661, target)
+                    Label31.Text = "QtVer  661"
+                ElseIf hWnd662 <> IntPtr.Zero Then
+                    GetWindowThreadProcessId(hWnd662, target)
+                    Label31.Text = "QtVer  662"
+                ElseIf hWnd663 <> IntPtr.Zero Then
+                    GetWindowThreadProcessId(hWnd663, target)
+                    Label31.Text = "QtVer  663"
+                Else
+
+                End If
+
+                If target <> 0 Then
+                    Dim wnX As UInt64
+                    ' wnX is the address of the notch byte and the base for the speed and signal
+                    ' addresses. It differs between the two TWRF entries.
+                    If ComboBox1.Text = "TWRF(A)" Then
+                        wnX = 13153907503
+                    Else
+                        wnX = 13153905743
+                    End If
+
+                    ' The speed float sits 1991689 bytes past wnX, the signal byte 119 bytes after
+                    ' that, and the 16-bit value at trainConnectsignaladdressB 19 bytes further
+                    ' on.
+                    Dim breakeaddress As UInt64 = Convert.ToUInt64(wnX + 1991689)
+                    Dim trainConnectsignaladdress As UInt64 = breakeaddress + 119 'ATCロスト表示と車間計
+                    Dim trainConnectsignaladdressB As UInt64 = trainConnectsignaladdress + 19 'B車連結
+
+                    Dim hprocess As IntPtr = OpenProcess(&H8 Or PROCESS_VM_READ Or PROCESS_VM_WRITE, False, target)
+                    If hprocess <> IntPtr.Zero Then
+                        Dim breakeraead(3) As Byte
+                        Dim trainConnectsignalB(1) As Byte
+                        Dim trainConnectsignal(0) As Byte
+                        ReadProcessMemory(hprocess, breakeaddress, breakeraead, 4, IntPtr.Zero)
+                        Dim hex As String = BitConverter.ToString(breakeraead).Replace("-", String.Empty)
+                        Dim breakerint = CLng("&H" + hex)
+
+                        Dim breakerreal
+                        ' The four bytes are an IEEE 754 single-precision float stored most
+                        ' significant byte first, read here as one big integer. Each band is one
+                        ' exponent: the bound is the bit pattern of a power of two, and the
+                        ' divisor is the size of one mantissa step inside that band. Example:
+                        ' 0x42480000 = 1112014848 lands in the 32 band, and (1112014848 -
+                        ' 1107296256) / 262144 + 32 = 50. Patterns below that of 1.0, including
+                        ' 0.0, give 0.
+                        If breakerint >= 1132462080 Then
+                            breakerreal = (CLng(breakerint) - 1132462080) / 32768 + 256
+                        ElseIf (breakerint < 1132462080 And breakerint >= 1124073472) Then
+                            breakerreal = (CLng(breakerint) - 1124073472) / 65536 + 128
+                        ElseIf (breakerint < 1124073472 And breakerint >= 1115684864) Then
+                            breakerreal = (CLng(breakerint) - 1115684864) / 131072 + 64
+                        ElseIf (breakerint < 1115684864 And breakerint >= 1107296256) Then
+                            breakerreal = (CLng(breakerint) - 1107296256) / 262144 + 32
+                        ElseIf (breakerint < 1107296256 And breakerint >= 1098907648) Then
+                            breakerreal = (CLng(breakerint) - 1098907648) / 524288 + 16
+                        ElseIf (breakerint < 1098907648 And breakerint >= 1090519040) Then
+                            breakerreal = (CLng(breakerint) - 1090519040) / 1048576 + 8
+                        ElseIf (breakerint < 1090519040 And breakerint >= 1082130432) Then
+                            breakerreal = (CLng(breakerint) - 1082130432) / 2097152 + 4
+                        ElseIf (breakerint < 1082130432 And breakerint >= 1073741824) Then
+                            breakerreal = (CLng(breakerint) - 1073741824) / 4194304 + 2
+                        ElseIf (breakerint < 1073741824 And breakerint >= 1065353216) Then
+                            breakerreal = (CLng(breakerint) - 1065353216) / 8388608 + 1
+                        Else
+                            breakerreal = 0
+                        End If
+
+
+                        Label10.Text = breakerreal
+
+                        ReadProcessMemory(hprocess, trainConnectsignaladdressB, trainConnectsignalB, 2, IntPtr.Zero)
+                        Dim trainConnectsignalBHex As String = BitConverter.ToString(trainConnectsignalB).Replace("-", String.Empty)
+                        Dim trainConnectsignalBint = CLng("&H" + trainConnectsignalBHex)
+                        Dim trainintervalindicator = trainConnectsignalBint - breakerreal
+
+                        ReadProcessMemory(hprocess, trainConnectsignaladdress, trainConnectsignal, 1, IntPtr.Zero)
+                        Dim trainConnectsignalHex As String = BitConverter.ToString(trainConnectsignal).Replace("-", String.Empty)
+                        Dim trainConnectsignalint = CLng("&H" + trainConnectsignalHex)
+                        Label11.Text = trainConnectsignalint
+                        ' This is the same door lamp rule as the DPEX branch, driven here by the
+                        ' signal byte.
+                        If trainConnectsignalint = 1 Then
+                            Label28.ForeColor = Color.YellowGreen
+                        Else
+                            Label28.ForeColor = Color.Black
+                        End If
+                        ' Label105 still holds the previous tick's value here, because it is
+                        ' overwritten only a few lines below. The difference is clamped to 0..10
+                        ' for Label13. Example: speed 80 against 85 gives 80 - 75 = 5.
+                        Dim trainintervaling = Int(Label10.Text) - (Label105.Text - 10)
+                        If 0 > trainintervaling Then
+                            Label13.Text = 0
+                        ElseIf trainintervaling > 10 Then
+                            Label13.Text = 10
+                        Else
+                            Label13.Text = trainintervaling
+                        End If
+                        ' Label105 becomes the big-endian 16-bit value at
+                        ' trainConnectsignaladdressB. ThreadMethod sends it as BCD on the next
+                        ' cycle.
+                        Label105.Text = trainConnectsignalBint
+                        If Label89.Text = "-" Then
+                        Else
+                            Dim word1 As String = Label89.Text.Substring(0, 2)
+                            Dim word2 As String = Label89.Text.Substring(2, 2)
+                            Dim word3 As String = Label89.Text.Substring(4, 2)
+                            Dim word4 As String = Label89.Text.Substring(6, 2)
+                            Dim word5 As String = Label89.Text.Substring(8, 2)
+                            Dim word6 As String = Label89.Text.Substring(10, 2)
+
+                            If word1 = "FF" Then
+                            ElseIf word1 = "1C" Then
+                                Label14.Text = "0"
+                            ElseIf word1 = "38" Then
+                                Label14.Text = "1"
+                            ElseIf word1 = "54" Then
+                                Label14.Text = "2"
+                            ElseIf word1 = "70" Then
+                                Label14.Text = "3"
+                            ElseIf word1 = "8B" Then
+                                Label14.Text = "4"
+                            ElseIf word1 = "A7" Then
+                                Label14.Text = "5"
+                            ElseIf word1 = "C3" Then
+                                Label14.Text = "6"
+                            ElseIf word1 = "DF" Then
+                                Label14.Text = "7"
+                            ElseIf word1 = "FB" Then
+                                Label14.Text = "8"
+                            End If
+
+                            ' Label14.Text is compared with 0 through numeric conversion, so "0"
+                            ' matches.
+                            If Label14.Text = 0 Then
+                                If word2 = "FF" Then
+                                ElseIf word2 = "12" Then
+                                    Label16.Text = "0"
+                                ElseIf word2 = "24" Then
+                                    Label16.Text = "1"
+                                ElseIf word2 = "36" Then
+                                    Label16.Text = "2"
+                                ElseIf word2 = "48" Then
+                                    Label16.Text = "3"
+                                ElseIf word2 = "5A" Then
+                                    Label16.Text = "4"
+                                ElseIf word2 = "6C" Then
+                                    Label16.Text = "5"
+                                ElseIf word2 = "7E" Then
+                                    Label16.Text = "6"
+                                ElseIf word2 = "90" Then
+                                    Label16.Text = "7"
+                                ElseIf word2 = "A2" Then
+                                    Label16.Text = "8"
+                                ElseIf word2 = "B4" Then
+                                    Label16.Text = "9"
+                                ElseIf word2 = "C6" Then
+                                    Label16.Text = "10"
+                                ElseIf word2 = "D7" Then
+                                    Label16.Text = "11"
+                                ElseIf word2 = "E9" Then
+                                    Label16.Text = "12"
+                                ElseIf word2 = "FB" Then
+                                    Label16.Text = "13"
+                                End If
+                            Else
+                                Label16.Text = "0"
+                            End If
+
+                            ' The game takes a single combined notch byte: 8 minus brake plus
+                            ' power. Full brake 8 gives 0, neutral gives 8, and power 13 gives 21.
+                            ' Power counts only when brake is 0; otherwise Label16 is forced to 0
+                            ' above.
+                            Dim l1 = 8
+                            l1 = l1 - Label14.Text + Label16.Text
+
+                            ' This writes one byte at wnX itself. With size 1, only the low byte
+                            ' of the Integer is copied on little-endian Windows, and that byte
+                            ' holds the whole 0..21 range.
+                            WriteProcessMemory1(hprocess, wnX, l1, 1, IntPtr.Zero)
+                        End If
+                    End If
+                End If
+            Else
+                Label31.Text = "QtVer  ---"
+                Label2.Text = "TWRF:404"
+            End If
+        Else
+            Label2.Text = "CTRL:empty" ''コンボボックスが空の場合
+        End If
+    End Sub
+    Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+
+        ' If addr.ini exists next to the executable, its whole contents prefill the brake address
+        ' box.
+        Dim filePATH As String = Application.StartupPath & "\addr.ini"
+
+        '既存のファイルがある場合は、文字列を読み込んで表示する
+        If File.Exists(filePATH) = True Then
+
+            'StramReaderオブジェクトの作成（UTF-8で読み込む場合）
+            Dim cReader As New StreamReader(filePATH, Encoding.GetEncoding("UTF-8"))
+
+            'ファイルを全て読み込む方法
+            TextBox1.Text = cReader.ReadToEnd()
+
+        Else
+
+        End If
+        ' A 1 ms interval is finer than the Windows timer resolution, so ticks come as fast as the
+        ' message loop delivers them.
+        Timer1.Interval = 1
+        Timer1.Start()
+
+        ' ThreadMethod writes to labels from a worker thread. This turns off the check that would
+        ' otherwise raise an exception on those cross-thread calls.
+        System.Windows.Forms.Control.CheckForIllegalCrossThreadCalls = False
+        AddHandler Application.ApplicationExit, AddressOf Application_ApplicationExit ''プログラム終了時にeventハンドラの追加
+    End Sub
+    Sub ThreadMethod()
+
+        Try
+            ' This Static flag is shared by every worker thread of this form. A thread that finds
+            ' it set skips the USB exchange, so overlapping ticks do nothing while one exchange is
+            ' under way.
+            Static g As Boolean = False
+            If g = False Then
+                g = True
+                wooperlooper = "1"
+
+                Dim ec As LibUsbDotNet.Main.ErrorCode = LibUsbDotNet.Main.ErrorCode.None
+
+                'Interface3
+                Dim reqPack = New UsbSetupPacket(&H41, &H9, &H201, &H0, &H2)
+                Dim tgtonnext() As Byte = {&H3, &H1}
+                Dim tgtoffnext() As Byte = {&H3, &H0}
+                'Interface1
+                Dim mastgtonnext() As Byte = {&H1, &H1}
+                Dim mastgtoffnext() As Byte = {&H1, &H0}
+                'Interface2
+                Dim btgtonnext() As Byte = {&H2, &H1}
+                Dim btgtoffnext() As Byte = {&H2, &H0}
+
+                Dim reqPack2 = New UsbSetupPacket(&H40, &H9, &H301, &H0, &H2)
+                Dim tgton() As Byte = {&H0, &H0, &H8A, &H16, &H88, &H8, &H88, &H8}
+
+                Dim masdata(5) As Byte
+                Dim brakedata(5) As Byte
+
+                ' Product 5 receives the 8-byte display report and supplies the lever report read
+                ' below. Product 4, used in the handlers, gets the two-byte off commands.
+                Dim ufd = New UsbDeviceFinder(2788, 5)
+                Dim device = UsbDevice.OpenUsbDevice(ufd)
+                If device Is Nothing Then
+                Else
+
+                    Label90.Text = "TypeS:contact"
+
+
+                    Dim trainintervalcontroll
+                    Dim trainintervalcontrollnokori
+                    Dim trainintervalcontrollwari
+
+                    ' This packs the value as binary-coded decimal, so each hex digit carries one
+                    ' decimal digit. Example: 123 gives 12*6 + 1*96 + 123 = 291 = 0x123, so wari
+                    ' becomes 0x01 and nokori becomes 0x23. Values up to 999 fit in 0x999; above
+                    ' 999 both bytes are forced to 255 just below.
+                    trainintervalcontroll = Int(Label105.Text / 10) * 6 + Int(Label105.Text / 100) * 96 + Int(Label105.Text)
+
+                    trainintervalcontrollwari = Int(trainintervalcontroll / 256)
+
+                    trainintervalcontrollnokori = trainintervalcontroll - Int(trainintervalcontrollwari * 256)
+
+                    If Int(Label105.Text) > 999 Then
+                        trainintervalcontrollwari = 255
+                        trainintervalcontrollnokori = 255
+                    End If
+
+                    If trainintervalcontrollnokori > 255 Then
+                        trainintervalcontrollnokori = 255
+                        flowbreaker = flowbreaker + 1
+                    End If
+                    If trainintervalcontrollwari > 255 Then
+                        trainintervalcontrollwari = 255
+                        flowbreaker = flowbreaker + 1
+                    End If
+
+                    Dim trainintervalindicator
+
+                    ' The speed bar has one step per 15 units, rounded up, and at most 22.
+                    ' Example: 100 gives 7. It drops to 0 when the speed exceeds 999.
+                    trainintervalindicator = Math.Ceiling(Int(Label10.Text) / 15)
+
+                    If trainintervalindicator > 22 Then
+                        trainintervalindicator = 22
+                        flowbreaker = flowbreaker + 1
+                    End If
+
+
+
+                    Dim trainintervalcontrollb
+                    Dim trainintervalcontrollnokorib
+                    Dim trainintervalcontrollwarib
+
+                    ' This is the same BCD packing for the speed in Label10. Example: 85 gives 8*6
+                    ' + 0 + 85 = 133 = 0x85.
+                    trainintervalcontrollb = Int(Label10.Text / 10) * 6 + Int(Label10.Text / 100) * 96 + Int(Label10.Text)
+
+                    trainintervalcontrollwarib = Int(trainintervalcontrollb / 256)
+
+                    trainintervalcontrollnokorib = trainintervalcontrollb - Int(trainintervalcontrollwarib * 256)
+
+                    If Int(Label10.Text) > 999 Then
+                        trainintervalcontrollwarib = 255
+                        trainintervalcontrollnokorib = 255
+                        trainintervalindicator = 0
+                    End If
+
+                    If trainintervalcontrollnokorib > 255 Then
+                        trainintervalcontrollnokorib = 255
+                        flowbreaker = flowbreaker + 1
+                    End If
+                    If trainintervalcontrollwarib > 255 Then
+                        trainintervalcontrollwarib = 255
+                        flowbreaker = flowbreaker + 1
+                    End If
+
+                    ' Label13 is sent with 128 added while the door lamp is lit, so 5 becomes 133.
+                    ' Any result over 138 is replaced by 128.
+                    Dim atcH = Label13.Text
+                    Dim atcL As Byte
+                    If Label28.ForeColor = Color.YellowGreen Then
+                        atcL = atcH + 128
+                    ElseIf Label28.ForeColor = Color.Black Then
+                        atcL = atcH
+                    Else
+                        atcL = atcH
+                    End If
+                    If atcL > 138 Then
+                        atcL = 128
+                        flowbreaker = flowbreaker + 1
+                    End If
+                    ' Report layout: two zero bytes, then the lamp and Label13 byte, the speed
+                    ' bar, speed BCD low and high, and Label105 BCD low and high. The reset report
+                    ' in the handlers uses this same layout, with 0 for the lamp and bar and 255
+                    ' in the four number bytes.
+                    Dim tgton2() As Byte = {&H0, &H0, atcL, trainintervalindicator, trainintervalcontrollnokorib, trainintervalcontrollwarib, trainintervalcontrollnokori, trainintervalcontrollwari}
+                    device.ControlTransfer(reqPack2, tgton2, tgton2.Length, Nothing)
+
+                    Dim reader As LibUsbDotNet.UsbEndpointReader = device.OpenEndpointReader(LibUsbDotNet.Main.ReadEndpointID.Ep01)
+                    Dim count As Integer
+                    ' This waits at most 20 ms. On timeout, count is 0, the string is empty, and
+                    ' Label89 keeps the previous report, so the last lever positions stay in
+                    ' effect.
+                    ec = reader.Read(masdata, 20, count)
+
+                    Dim str As String = System.Text.Encoding.Default.GetString(masdata, 0, count)
+                    If str = "" Then
+                    Else
+                        Label89.Text = BitConverter.ToString(masdata).Replace("-", String.Empty)
+                    End If
+                    ' The device is closed and UsbDevice.Exit is called every cycle, so the next
+                    ' worker opens it again from scratch.
+                    If device IsNot Nothing Then
+                        ' Free usb resources
+                        If device.IsOpen Then device.Close()
+                        device = Nothing
+                        ' Free usb device
+                        UsbDevice.Exit()
+                    End If
+                End If
+            End If
+            ' Label1005 counts finished cycles. When the seconds digits change, Label1006 shows
+            ' how many cycles ran since the last change, which is cycles per second.
+            Label1005.Text = Label1005.Text + 1
+            Dim dtNow As DateTime = DateTime.Now
+            If dtNow.ToString("ss") = timememory Then
+            Else
+                Label1006.Text = Label1005.Text - framememory
+                timememory = dtNow.ToString("ss")
+                framememory = Label1005.Text
+                If framememory > 100000 Then
+                    Label1005.Text = 0
+                End If
+            End If
+            g = False
+            wooperlooper = "0"
+        Catch ex As System.ComponentModel.Win32Exception
+
+            Thread.Sleep(200)
+            Dim ufd = New UsbDeviceFinder(2788, 5)
+
+            Dim reqPack2 = New UsbSetupPacket(&H40, &H9, &H301, &H0, &H2)
+            Dim tgton() As Byte = {&H0, &H0, &H0, &H0, &HFF, &HFF, &HFF, &HFF}
+            Dim device = UsbDevice.OpenUsbDevice(ufd)
+            If device Is Nothing Then
+            Else
+                device.ControlTransfer(reqPack2, tgton, tgton.Length, Nothing)
+
+
+                If device IsNot Nothing Then
+                    ' Free usb resources
+                    If device.IsOpen Then device.Close()
+                    device = Nothing
+                    ' Free usb device
+                    UsbDevice.Exit()
+                End If
+            End If
+        Catch ex As System.NullReferenceException
+
+            Thread.Sleep(200)
+            Dim ufd = New UsbDeviceFinder(2788, 4)
+            Dim tgtoff() As Byte = {&H1, &H0}
+            Dim tgtoff2() As Byte = {&H2, &H0}
+            Dim tgtoffnext() As Byte = {&H3, &H0}
+            Dim reqPack = New UsbSetupPacket(&H41, &H9, &H201, &H0, &H2)
+
+            Dim device = UsbDevice.OpenUsbDevice(ufd)
+            If device Is Nothing Then
+            Else
+                device.ControlTransfer(reqPack, tgtoffnext, tgtoffnext.Length, Nothing)
+                device.ControlTransfer(reqPack, tgtoff, tgtoff.Length, Nothing)
+                device.ControlTransfer(reqPack, tgtoff2, tgtoff2.Length, Nothing)
+                If device IsNot Nothing Then
+                    ' Free usb resources
+                    If device.IsOpen Then device.Close()
+                    device = Nothing
+                    ' Free usb device
+                    UsbDevice.Exit()
+                End If
+            End If
+
+            Dim ufd2 = New UsbDeviceFinder(2788, 5)
+
+            Dim reqPack2 = New UsbSetupPacket(&H40, &H9, &H301, &H0, &H2)
+            Dim tgton() As Byte = {&H0, &H0, &H0, &H0, &HFF, &HFF, &HFF, &HFF}
+            Dim device2 = UsbDevice.OpenUsbDevice(ufd2)
+            If device2 Is Nothing Then
+            Else
+                device2.ControlTransfer(reqPack2, tgton, tgton.Length, Nothing)
+
+
+                If device2 IsNot Nothing Then
+                    ' Free usb resources
+                    If device2.IsOpen Then device2.Close()
+                    device2 = Nothing
+                    ' Free usb device
+                    UsbDevice.Exit()
+                End If
+            End If
+
+        Catch ex As InvalidCastException
+            Thread.Sleep(200)
+            Dim ufd = New UsbDeviceFinder(2788, 4)
+            Dim tgtoff() As Byte = {&H1, &H0}
+            Dim tgtoff2() As Byte = {&H2, &H0}
+            Dim tgtoffnext() As Byte = {&H3, &H0}
+            Dim reqPack = New UsbSetupPacket(&H41, &H9, &H201, &H0, &H2)
+
+            Dim device = UsbDevice.OpenUsbDevice(ufd)
+            If device Is Nothing Then
+            Else
+                device.ControlTransfer(reqPack, tgtoffnext, tgtoffnext.Length, Nothing)
+                device.ControlTransfer(reqPack, tgtoff, tgtoff.Length, Nothing)
+                device.ControlTransfer(reqPack, tgtoff2, tgtoff2.Length, Nothing)
+                If device IsNot Nothing Then
+                    ' Free usb resources
+                    If device.IsOpen Then device.Close()
+                    device = Nothing
+                    ' Free usb device
+                    UsbDevice.Exit()
+                End If
+            End If
+            Dim ufd2 = New UsbDeviceFinder(2788, 5)
+
+            Dim reqPack2 = New UsbSetupPacket(&H40, &H9, &H301, &H0, &H2)
+            Dim tgton() As Byte = {&H0, &H0, &H0, &H0, &HFF, &HFF, &HFF, &HFF}
+            Dim device2 = UsbDevice.OpenUsbDevice(ufd2)
+            If device2 Is Nothing Then
+            Else
+                device2.ControlTransfer(reqPack2, tgton, tgton.Length, Nothing)
+
+
+                If device2 IsNot Nothing Then
+                    ' Free usb resources
+                    If device2.IsOpen Then device2.Close()
+                    device2 = Nothing
+                    ' Free usb device
+                    UsbDevice.Exit()
+                End If
+            End If
+        End Try
+
+    End Sub
+    ''' <summary>
+    ''' On application exit the same resets run once, and then the handler removes itself.
+    ''' </summary>
+    Private Sub Application_ApplicationExit(ByVal sender As Object, ByVal e As EventArgs)
+
+        Thread.Sleep(200)
+        Dim ufd = New UsbDeviceFinder(2788, 4)
+        Dim tgtoff() As Byte = {&H1, &H0}
+        Dim tgtoff2() As Byte = {&H2, &H0}
+        Dim tgtoffnext() As Byte = {&H3, &H0}
+        Dim reqPack = New UsbSetupPacket(&H41, &H9, &H201, &H0, &H2)
+
+        Dim device = UsbDevice.OpenUsbDevice(ufd)
+        If device Is Nothing Then
+        Else
+            device.ControlTransfer(reqPack, tgtoffnext, tgtoffnext.Length, Nothing)
+            device.ControlTransfer(reqPack, tgtoff, tgtoff.Length, Nothing)
+            device.ControlTransfer(reqPack, tgtoff2, tgtoff2.Length, Nothing)
+            If device IsNot Nothing Then
+                ' Free usb resources
+                If device.IsOpen Then device.Close()
+                device = Nothing
+                ' Free usb device
+                UsbDevice.Exit()
+            End If
+        End If
+        Dim ufd2 = New UsbDeviceFinder(2788, 5)
+
+        Dim reqPack2 = New UsbSetupPacket(&H40, &H9, &H301, &H0, &H2)
+        Dim tgton() As Byte = {&H0, &H0, &H0, &H0, &HFF, &HFF, &HFF, &HFF}
+        Dim device2 = UsbDevice.OpenUsbDevice(ufd2)
+        If device2 Is Nothing Then
+        Else
+            device2.ControlTransfer(reqPack2, tgton, tgton.Length, Nothing)
+
+
+            If device2 IsNot Nothing Then
+                ' Free usb resources
+                If device2.IsOpen Then device2.Close()
+                device2 = Nothing
+                ' Free usb device
+                UsbDevice.Exit()
+            End If
+        End If
+
+
+        RemoveHandler Application.ApplicationExit, AddressOf Application_ApplicationExit
+    End Sub
+
+    ''' <summary>
+    ''' This strips spaces, apostrophes and the letters G to Z in both cases before the address is
+    ''' locked. The button toggles only when more than 4 characters remain. AutoCheck is off, so the
+    ''' checked state changes only here. While the button is checked, the box is disabled and the
+    ''' DPEX branch is allowed to run.
+    ''' </summary>
+    Private Sub RadioButton1_Click(sender As Object, e As EventArgs) Handles RadioButton1.Click
+        TextBox1.Text = TextBox1.Text.Replace("'", "")
+        TextBox1.Text = TextBox1.Text.Replace(" ", "")
+        TextBox1.Text = TextBox1.Text.Replace("G", "")
+        TextBox1.Text = TextBox1.Text.Replace("H", "")
+        TextBox1.Text = TextBox1.Text.Replace("I", "")
+        TextBox1.Text = TextBox1.Text.Replace("J", "")
+        TextBox1.Text = TextBox1.Text.Replace("K", "")
+        TextBox1.Text = TextBox1.Text.Replace("L", "")
+        TextBox1.Text = TextBox1.Text.Replace("M", "")
+        TextBox1.Text = TextBox1.Text.Replace("N", "")
+        TextBox1.Text = TextBox1.Text.Replace("O", "")
+        TextBox1.Text = TextBox1.Text.Replace("P", "")
+        TextBox1.Text = TextBox1.Text.Replace("Q", "")
+        TextBox1.Text = TextBox1.Text.Replace("R", "")
+        TextBox1.Text = TextBox1.Text.Replace("S", "")
+        TextBox1.Text = TextBox1.Text.Replace("T", "")
+        TextBox1.Text = TextBox1.Text.Replace("U", "")
+        TextBox1.Text = TextBox1.Text.Replace("V", "")
+        TextBox1.Text = TextBox1.Text.Replace("W", "")
+        TextBox1.Text = TextBox1.Text.Replace("X", "")
+        TextBox1.Text = TextBox1.Text.Replace("Y", "")
+        TextBox1.Text = TextBox1.Text.Replace("Z", "")
+        TextBox1.Text = TextBox1.Text.Replace("g", "")
+        TextBox1.Text = TextBox1.Text.Replace("h", "")
+        TextBox1.Text = TextBox1.Text.Replace("i", "")
+        TextBox1.Text = TextBox1.Text.Replace("j", "")
+        TextBox1.Text = TextBox1.Text.Replace("k", "")
+        TextBox1.Text = TextBox1.Text.Replace("l", "")
+        TextBox1.Text = TextBox1.Text.Replace("m", "")
+        TextBox1.Text = TextBox1.Text.Replace("n", "")
+        TextBox1.Text = TextBox1.Text.Replace("o", "")
+        TextBox1.Text = TextBox1.Text.Replace("p", "")
+        TextBox1.Text = TextBox1.Text.Replace("q", "")
+        TextBox1.Text = TextBox1.Text.Replace("r", "")
+        TextBox1.Text = TextBox1.Text.Replace("s", "")
+        TextBox1.Text = TextBox1.Text.Replace("t", "")
+        TextBox1.Text = TextBox1.Text.Replace("u", "")
+        TextBox1.Text = TextBox1.Text.Replace("v", "")
+        TextBox1.Text = TextBox1.Text.Replace("w", "")
+        TextBox1.Text = TextBox1.Text.Replace("x", "")
+        TextBox1.Text = TextBox1.Text.Replace("y", "")
+        TextBox1.Text = TextBox1.Text.Replace("z", "")
+        If TextBox1.TextLength > 4 Then
+            RadioButton1.Checked = Not RadioButton1.Checked
+            If RadioButton1.Checked = True Then
+                RadioButton1.Text = "運転中"
+                TextBox1.Enabled = False
+            Else
+                RadioButton1.Text = "運転開始"
+                TextBox1.Enabled = True
+            End If
+        End If
+    End Sub
+End Class
