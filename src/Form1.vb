@@ -13,7 +13,7 @@ Public Class Form1
     Const PROCESS_VM_OPERATION As Integer = &H8
     Const PROCESS_VM_READ As Integer = &H10
     Const PROCESS_VM_WRITE As Integer = &H20
-    Public Declare Auto Function FindWindow Lib "user32.dll" (ByVal lpClassName As String, ByVal lpWindowName As String) As IntPtr
+    Public Declare Auto Function FindWindow Lib "user32.dll" (<MarshalAs(UnmanagedType.LPTStr)> ByVal lpClassName As String, <MarshalAs(UnmanagedType.LPTStr)> ByVal lpWindowName As String) As IntPtr
     Private Declare Function GetWindowThreadProcessId Lib "user32.dll" (ByVal hwnd As IntPtr, ByRef lpdwProcessId As Integer) As Integer
     Private Declare Function OpenProcess Lib "kernel32.dll" (ByVal dwDesiredAccess As Integer, ByVal bInheritHandle As Boolean, ByVal dwProcessId As Integer) As IntPtr
     Private Declare Function ReadProcessMemory Lib "kernel32.dll" (ByVal hProcess As IntPtr, ByVal lpBaseAddress As Long, ByVal lpBuffer As Byte(), ByVal nSize As Integer, ByVal lpNumberOfBytesRead As IntPtr) As Integer
@@ -552,8 +552,8 @@ Public Class Form1
         Timer1.Interval = 1
         Timer1.Start()
 
-        ' ThreadMethod writes to labels from a worker thread. This turns off the check that would
-        ' otherwise raise an exception on those cross-thread calls.
+        ' ThreadMethod reads labels from a worker thread and writes them through Invoke. This turns
+        ' off the check that would otherwise raise an exception on those cross-thread reads.
         System.Windows.Forms.Control.CheckForIllegalCrossThreadCalls = False
         AddHandler Application.ApplicationExit, AddressOf Application_ApplicationExit ''プログラム終了時にeventハンドラの追加
     End Sub
@@ -594,7 +594,7 @@ Public Class Form1
                 If device Is Nothing Then
                 Else
 
-                    Label90.Text = "TypeS:contact"
+                    Me.Invoke(Sub() Label90.Text = "TypeS:contact")
 
 
                     Dim trainintervalcontroll
@@ -697,7 +697,7 @@ Public Class Form1
                     Dim str As String = System.Text.Encoding.Default.GetString(masdata, 0, count)
                     If str = "" Then
                     Else
-                        Label89.Text = BitConverter.ToString(masdata).Replace("-", String.Empty)
+                        Me.Invoke(Sub() Label89.Text = BitConverter.ToString(masdata).Replace("-", String.Empty))
                     End If
                     ' The device is closed and UsbDevice.Exit is called every cycle, so the next
                     ' worker opens it again from scratch.
@@ -712,17 +712,19 @@ Public Class Form1
             End If
             ' Label1005 counts finished cycles. When the seconds digits change, Label1006 shows
             ' how many cycles ran since the last change, which is cycles per second.
-            Label1005.Text = Label1005.Text + 1
-            Dim dtNow As DateTime = DateTime.Now
-            If dtNow.ToString("ss") = timememory Then
-            Else
-                Label1006.Text = Label1005.Text - framememory
-                timememory = dtNow.ToString("ss")
-                framememory = Label1005.Text
-                If framememory > 100000 Then
-                    Label1005.Text = 0
-                End If
-            End If
+            Me.Invoke(Sub()
+                          Label1005.Text = Label1005.Text + 1
+                          Dim dtNow As DateTime = DateTime.Now
+                          If dtNow.ToString("ss") = timememory Then
+                          Else
+                              Label1006.Text = Label1005.Text - framememory
+                              timememory = dtNow.ToString("ss")
+                              framememory = Label1005.Text
+                              If framememory > 100000 Then
+                                  Label1005.Text = 0
+                              End If
+                          End If
+                      End Sub)
             g = False
             wooperlooper = "0"
         Catch ex As System.ComponentModel.Win32Exception
@@ -930,6 +932,9 @@ Public Class Form1
         TextBox1.Text = TextBox1.Text.Replace("x", "")
         TextBox1.Text = TextBox1.Text.Replace("y", "")
         TextBox1.Text = TextBox1.Text.Replace("z", "")
+        ' Mono's RadioButton flips Checked on a click even with AutoCheck off; this puts back the state
+        ' that the box holds, so that only the toggle below changes it.
+        RadioButton1.Checked = Not TextBox1.Enabled
         If TextBox1.TextLength > 4 Then
             RadioButton1.Checked = Not RadioButton1.Checked
             If RadioButton1.Checked = True Then
