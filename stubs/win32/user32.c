@@ -21,7 +21,8 @@ static XErrorHandler begin(void)
 
 static void end(XErrorHandler previous)
 {
-    XSync(display, False);
+    if (display)
+        XSync(display, False);
     XSetErrorHandler(previous);
 }
 
@@ -68,10 +69,7 @@ intptr_t FindWindow(const char *class_name, const char *title)
     Window found = 0;
     if (display)
         found = search(DefaultRootWindow(display), class_name, title, 1);
-    if (display)
-        end(previous);
-    else
-        XSetErrorHandler(previous);
+    end(previous);
     return (intptr_t)found;
 }
 
@@ -90,10 +88,7 @@ int GetWindowThreadProcessId(intptr_t hwnd, int *process_id)
         if (data)
             XFree(data);
     }
-    if (display)
-        end(previous);
-    else
-        XSetErrorHandler(previous);
+    end(previous);
     if (process_id)
         *process_id = pid;
     return pid;
