@@ -19,7 +19,6 @@ Friend Class Session
     Private ReadOnly logStart As Long
     Friend ReadOnly Form As New WindowsApp1.Form1()
 
-
     Private Shared Function CaptureStandardError() As FileStream
         Environment.SetEnvironmentVariable("CONTROLLER_LEVERS", LeversPath)
         Dim file As New FileStream(LogPath, FileMode.Create, FileAccess.Write, FileShare.ReadWrite)
@@ -63,10 +62,6 @@ Friend Class Session
         Return True
     End Function
 
-    Friend Sub Pump(seconds As Double)
-        WaitFor(Function() False, seconds)
-    End Sub
-
     ''' <summary>A mouse click: under Mono it runs the button's own OnClick before the Click event.</summary>
     Friend Shared Sub Click(button As ButtonBase)
         GetType(ButtonBase).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(button, {EventArgs.Empty})
@@ -82,8 +77,9 @@ Friend Class Session
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        ' Lets the workers that are under way finish before the form goes.
         Form.Timer1.Stop()
-        Pump(0.5)
+        WaitFor(Function() False, 0.5)
         Form.Close()
         Levers = Nothing
     End Sub
