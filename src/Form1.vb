@@ -50,7 +50,8 @@ Public Class Form1
                 GetWindowThreadProcessId(hWnd, target)
                 If target <> 0 Then
                     ' The DPEX branch runs only while the address box is locked by the start
-                    ' button. The address is parsed as hex on every tick.
+                    ' button. The address is parsed as hex on every tick; white space around it, such
+                    ' as addr.ini's line break, is allowed, and any other text skips the tick.
                     If TextBox1.Enabled = False Then
                         ' &H8 is PROCESS_VM_OPERATION, which WriteProcessMemory needs together
                         ' with PROCESS_VM_WRITE.
@@ -62,7 +63,8 @@ Public Class Form1
                             ' door -0x201, emrbrakevave -0x204, safetyrelay -0x205, doorearly
                             ' -0x24A. The addresses are chained, so changing one offset shifts
                             ' every address derived after it.
-                            Dim breakeaddressM As UInt64 = Convert.ToUInt64(TextBox1.Text, 16)
+                            Dim breakeaddressM As UInt64
+                            If UInt64.TryParse(TextBox1.Text, Globalization.NumberStyles.HexNumber, Nothing, breakeaddressM) = False Then Exit Sub
                             Dim masconaddressM As UInt64 = breakeaddressM + 2
                             Dim trainfodefaddress As UInt64 = masconaddressM + &H632 'SU向け
                             Dim breakSaddress As UInt64 = breakeaddressM - &H1EC
@@ -543,6 +545,7 @@ Public Class Form1
 
             'ファイルを全て読み込む方法
             TextBox1.Text = cReader.ReadToEnd()
+            cReader.Close()
 
         Else
 
@@ -668,7 +671,7 @@ Public Class Form1
                     ' Label13 is sent with 128 added while the door lamp is lit, so 5 becomes 133.
                     ' Any result over 138 is replaced by 128.
                     Dim atcH = Label13.Text
-                    Dim atcL As Byte
+                    Dim atcL As Integer
                     If Label28.ForeColor = Color.YellowGreen Then
                         atcL = atcH + 128
                     ElseIf Label28.ForeColor = Color.Black Then
@@ -722,6 +725,7 @@ Public Class Form1
                               framememory = Label1005.Text
                               If framememory > 100000 Then
                                   Label1005.Text = 0
+                                  framememory = 0
                               End If
                           End If
                       End Sub)

@@ -21,6 +21,16 @@ Public Class LinkTests
             Assert.True(Session.WaitFor(Function() form.Label105.Text = "65535"))
             Assert.True(Session.WaitFor(Function() form.Label105.Text = "120"))
 
+            ' A game byte of 128 or more with the lamp lit goes out as 128.
+            emulator.Send("l5", 200)
+            Assert.True(Session.WaitFor(Function() session.Received().Any(Function(line) line.Contains("data=00 00 80 "))))
+
+            ' The address as addr.ini holds it, with a line break after it.
+            Session.Click(form.RadioButton1)
+            session.Choose("DPEX", emulator.Address & vbCrLf)
+            emulator.Send("l5", 7)
+            Assert.True(Session.WaitFor(Function() form.Label13.Text = "7"))
+
             emulator.Send("l4", 0)
             Assert.True(Session.WaitFor(Function() form.Label28.ForeColor = Color.Black))
         End Using
