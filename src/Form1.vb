@@ -835,6 +835,9 @@ Public Class Form1
                     UsbDevice.Exit()
                 End If
             End If
+        Catch ex As InvalidOperationException
+            ' The window closed while this worker ran, so Invoke has no window left; the exit
+            ' handler resets the controller.
         End Try
 
     End Sub

@@ -62,5 +62,7 @@ Public Class ControllerTests
         closer.Start()
         Application.Run(form)
         AssertReset(session.Received())
+        ' A worker that was still under way when the window closed ends quietly.
+        form.ThreadMethod()
     End Sub
 End Class
