@@ -53,9 +53,9 @@ Public Class Form1
                     ' button. The address is parsed as hex on every tick; white space around it, such
                     ' as addr.ini's line break, is allowed, and any other text skips the tick.
                     If TextBox1.Enabled = False Then
-                        ' &H8 is PROCESS_VM_OPERATION, which WriteProcessMemory needs together
-                        ' with PROCESS_VM_WRITE.
-                        Dim hprocess As IntPtr = OpenProcess(&H8 Or PROCESS_VM_READ Or PROCESS_VM_WRITE, False, target)
+                        ' WriteProcessMemory needs PROCESS_VM_OPERATION together with
+                        ' PROCESS_VM_WRITE.
+                        Dim hprocess As IntPtr = OpenProcess(PROCESS_VM_OPERATION Or PROCESS_VM_READ Or PROCESS_VM_WRITE, False, target)
                         If hprocess <> IntPtr.Zero Then
                             ' Every other DPEX address is a fixed offset from the brake address
                             ' typed in hex: mascon +2, trainfodef +0x634, breakS -0x1EC,
@@ -369,7 +369,7 @@ Public Class Form1
                     Dim trainConnectsignaladdress As UInt64 = breakeaddress + 119 'ATCロスト表示と車間計
                     Dim trainConnectsignaladdressB As UInt64 = trainConnectsignaladdress + 19 'B車連結
 
-                    Dim hprocess As IntPtr = OpenProcess(&H8 Or PROCESS_VM_READ Or PROCESS_VM_WRITE, False, target)
+                    Dim hprocess As IntPtr = OpenProcess(PROCESS_VM_OPERATION Or PROCESS_VM_READ Or PROCESS_VM_WRITE, False, target)
                     If hprocess <> IntPtr.Zero Then
                         Dim breakeraead(3) As Byte
                         Dim trainConnectsignalB(1) As Byte
