@@ -41,9 +41,7 @@ Public Class Form1
         Dim T As New Thread(AddressOf ThreadMethod)
         T.Start() ''Thread関数の開始
         If ComboBox1.Text = "DPEX" Then
-            Dim caption_text As String = "Qt651QWindowIcon"
-
-            Dim hWnd As IntPtr = FindWindow(caption_text, vbNullString)
+            Dim hWnd As IntPtr = FindWindow("Qt651QWindowIcon", vbNullString)
             If hWnd <> IntPtr.Zero Then
                 Label2.Text = "DPEX:contact"
                 Dim target As Integer
@@ -303,21 +301,13 @@ Public Class Form1
             End If
 
         ElseIf ComboBox1.Text = "TWRF(A)" OrElse ComboBox1.Text = "TWRF(J)" Then
-            Dim caption_text652 As String = "Qt652QWindowIcon"
-            Dim caption_text5152 As String = "Qt5152QWindowIcon"
-            Dim caption_text653 As String = "Qt653QWindowIcon"
-            Dim caption_text660 As String = "Qt660QWindowIcon"
-            Dim caption_text661 As String = "Qt661QWindowIcon"
-            Dim caption_text662 As String = "Qt662QWindowIcon"
-            Dim caption_text663 As String = "Qt663QWindowIcon"
-
-            Dim hWnd652 As IntPtr = FindWindow(caption_text652, vbNullString)
-            Dim hWnd5152 As IntPtr = FindWindow(caption_text5152, vbNullString)
-            Dim hWnd653 As IntPtr = FindWindow(caption_text653, vbNullString)
-            Dim hWnd660 As IntPtr = FindWindow(caption_text660, vbNullString)
-            Dim hWnd661 As IntPtr = FindWindow(caption_text661, vbNullString)
-            Dim hWnd662 As IntPtr = FindWindow(caption_text662, vbNullString)
-            Dim hWnd663 As IntPtr = FindWindow(caption_text663, vbNullString)
+            Dim hWnd652 As IntPtr = FindWindow("Qt652QWindowIcon", vbNullString)
+            Dim hWnd5152 As IntPtr = FindWindow("Qt5152QWindowIcon", vbNullString)
+            Dim hWnd653 As IntPtr = FindWindow("Qt653QWindowIcon", vbNullString)
+            Dim hWnd660 As IntPtr = FindWindow("Qt660QWindowIcon", vbNullString)
+            Dim hWnd661 As IntPtr = FindWindow("Qt661QWindowIcon", vbNullString)
+            Dim hWnd662 As IntPtr = FindWindow("Qt662QWindowIcon", vbNullString)
+            Dim hWnd663 As IntPtr = FindWindow("Qt663QWindowIcon", vbNullString)
 
             If hWnd652 <> IntPtr.Zero OrElse hWnd5152 <> IntPtr.Zero OrElse hWnd653 <> IntPtr.Zero OrElse hWnd660 <> IntPtr.Zero OrElse hWnd661 <> IntPtr.Zero OrElse hWnd662 <> IntPtr.Zero OrElse hWnd663 <> IntPtr.Zero Then
 
