@@ -56,80 +56,77 @@ Public Class Form1
                         Dim hprocess As IntPtr = OpenProcess(PROCESS_VM_OPERATION Or PROCESS_VM_READ Or PROCESS_VM_WRITE, False, target)
                         If hprocess <> IntPtr.Zero Then
                             ' Every other DPEX address is a fixed offset from the brake address
-                            ' typed in hex: mascon +2, trainfodef +0x634, breakS -0x1EC,
-                            ' breakindicator -0x1FC, atcpresentation -0x1FD, atcfunction -0x200,
-                            ' door -0x201, emrbrakevave -0x204, safetyrelay -0x205, doorearly
-                            ' -0x24A. The addresses are chained, so changing one offset shifts
-                            ' every address derived after it.
+                            ' typed in hex: mascon +2, trainfodef +0x634, doorlamp -0x1EC, speedL
+                            ' -0x1FC, speed -0x1FD, atcpresentationL -0x200, atcpresentation
+                            ' -0x201, atcnoticeL -0x204, atcnotice -0x205, led10 -0x24A. The
+                            ' addresses are chained, so changing one offset shifts every address
+                            ' derived after it.
                             Dim breakeaddressM As UInt64
                             If UInt64.TryParse(TextBox1.Text, Globalization.NumberStyles.HexNumber, Nothing, breakeaddressM) = False Then Exit Sub
                             Dim masconaddressM As UInt64 = breakeaddressM + 2
                             Dim trainfodefaddress As UInt64 = masconaddressM + &H632 'SU向け
-                            Dim breakSaddress As UInt64 = breakeaddressM - &H1EC
-                            Dim breakindicatoraddress As UInt64 = breakSaddress - &H10
-                            Dim atcpresentationaddress As UInt64 = breakindicatoraddress - &H1
-                            Dim atcfunctionaddress As UInt64 = atcpresentationaddress - &H3
-                            Dim dooraddress As UInt64 = atcfunctionaddress - &H1
-                            Dim emrbrakevaveaddress As UInt64 = dooraddress - &H3
-                            Dim safetyrelayaddress As UInt64 = emrbrakevaveaddress - &H1
-                            Dim doorearlyaddress As UInt64 = safetyrelayaddress - &H45
-                            Dim masconread(0) As Byte
-                            Dim breakeread(0) As Byte
-                            Dim doorearlyread(0) As Byte
-                            Dim safetyread(0) As Byte
-                            Dim dooread(0) As Byte
-                            Dim atcfunread(0) As Byte
-                            Dim atcpreread(0) As Byte
+                            Dim doorlampaddress As UInt64 = breakeaddressM - &H1EC
+                            Dim speedaddressL As UInt64 = doorlampaddress - &H10
+                            Dim speedaddress As UInt64 = speedaddressL - &H1
+                            Dim atcpresentationaddressL As UInt64 = speedaddress - &H3
+                            Dim atcpresentationaddress As UInt64 = atcpresentationaddressL - &H1
+                            Dim atcnoticeaddressL As UInt64 = atcpresentationaddress - &H3
+                            Dim atcnoticeaddress As UInt64 = atcnoticeaddressL - &H1
+                            Dim led10address As UInt64 = atcnoticeaddress - &H45
+                            Dim atcnoticeLread(0) As Byte
+                            Dim atcnoticeread(0) As Byte
+                            Dim atcpresentationLread(0) As Byte
+                            Dim atcpresentationread(0) As Byte
+                            Dim speedLread(0) As Byte
+                            Dim speedread(0) As Byte
+                            Dim doorlampread(0) As Byte
                             Dim trainfodef(0) As Byte
-                            Dim breakread(0) As Byte
-                            ReadProcessMemory(hprocess, emrbrakevaveaddress, masconread, 1, IntPtr.Zero)
-                            Dim masconHex As String = BitConverter.ToString(masconread).Replace("-", String.Empty)
-                            Dim masconint = CLng("&H" + masconHex)
+                            Dim led10read(0) As Byte
+                            ReadProcessMemory(hprocess, atcnoticeaddressL, atcnoticeLread, 1, IntPtr.Zero)
+                            Dim atcnoticeLHex As String = BitConverter.ToString(atcnoticeLread).Replace("-", String.Empty)
+                            Dim atcnoticeLint = CLng("&H" + atcnoticeLHex)
 
-                            ReadProcessMemory(hprocess, safetyrelayaddress, breakeread, 1, IntPtr.Zero)
-                            Dim breakHex As String = BitConverter.ToString(breakeread).Replace("-", String.Empty)
-                            Dim breakint = CLng("&H" + breakHex)
+                            ReadProcessMemory(hprocess, atcnoticeaddress, atcnoticeread, 1, IntPtr.Zero)
+                            Dim atcnoticeHex As String = BitConverter.ToString(atcnoticeread).Replace("-", String.Empty)
+                            Dim atcnoticeint = CLng("&H" + atcnoticeHex)
 
-                            ReadProcessMemory(hprocess, atcfunctionaddress, doorearlyread, 1, IntPtr.Zero)
-                            Dim atcfunHex As String = BitConverter.ToString(doorearlyread).Replace("-", String.Empty)
-                            Dim atcfunint = CLng("&H" + atcfunHex)
+                            ReadProcessMemory(hprocess, atcpresentationaddressL, atcpresentationLread, 1, IntPtr.Zero)
+                            Dim atcpresentationLHex As String = BitConverter.ToString(atcpresentationLread).Replace("-", String.Empty)
+                            Dim atcpresentationLint = CLng("&H" + atcpresentationLHex)
 
-                            ReadProcessMemory(hprocess, dooraddress, safetyread, 1, IntPtr.Zero)
-                            Dim atcpreHex As String = BitConverter.ToString(safetyread).Replace("-", String.Empty)
-                            Dim atcpreint = CLng("&H" + atcpreHex)
+                            ReadProcessMemory(hprocess, atcpresentationaddress, atcpresentationread, 1, IntPtr.Zero)
+                            Dim atcpresentationHex As String = BitConverter.ToString(atcpresentationread).Replace("-", String.Empty)
+                            Dim atcpresentationint = CLng("&H" + atcpresentationHex)
 
-                            ReadProcessMemory(hprocess, breakindicatoraddress, dooread, 1, IntPtr.Zero)
-                            Dim dooHex As String = BitConverter.ToString(dooread).Replace("-", String.Empty)
-                            Dim dooint = CLng("&H" + dooHex)
+                            ReadProcessMemory(hprocess, speedaddressL, speedLread, 1, IntPtr.Zero)
+                            Dim speedLHex As String = BitConverter.ToString(speedLread).Replace("-", String.Empty)
+                            Dim speedLint = CLng("&H" + speedLHex)
 
-                            ReadProcessMemory(hprocess, atcpresentationaddress, atcfunread, 1, IntPtr.Zero)
-                            Dim safetyHex As String = BitConverter.ToString(atcfunread).Replace("-", String.Empty)
-                            Dim safetyint = CLng("&H" + safetyHex)
+                            ReadProcessMemory(hprocess, speedaddress, speedread, 1, IntPtr.Zero)
+                            Dim speedHex As String = BitConverter.ToString(speedread).Replace("-", String.Empty)
+                            Dim speedint = CLng("&H" + speedHex)
 
-                            ReadProcessMemory(hprocess, breakSaddress, atcpreread, 1, IntPtr.Zero)
-                            Dim doorearlyHex As String = BitConverter.ToString(atcpreread).Replace("-", String.Empty)
-                            Dim doorearlyint = CLng("&H" + doorearlyHex)
+                            ReadProcessMemory(hprocess, doorlampaddress, doorlampread, 1, IntPtr.Zero)
+                            Dim doorlampHex As String = BitConverter.ToString(doorlampread).Replace("-", String.Empty)
+                            Dim doorlampint = CLng("&H" + doorlampHex)
 
-                            ReadProcessMemory(hprocess, doorearlyaddress, breakread, 1, IntPtr.Zero)
-                            Dim breakreadHex As String = BitConverter.ToString(breakread).Replace("-", String.Empty)
-                            Dim breakreadint = CLng("&H" + breakreadHex)
+                            ReadProcessMemory(hprocess, led10address, led10read, 1, IntPtr.Zero)
+                            Dim led10Hex As String = BitConverter.ToString(led10read).Replace("-", String.Empty)
+                            Dim led10int = CLng("&H" + led10Hex)
 
                             ReadProcessMemory(hprocess, trainfodefaddress, trainfodef, 1, IntPtr.Zero)
                             Dim trainfodefHex As String = BitConverter.ToString(trainfodef).Replace("-", String.Empty)
                             Dim trainfodefint = CLng("&H" + trainfodefHex)
 
-                            ' Each pair of reads covers two adjacent bytes, with the lower address
-                            ' as the high byte. So l1 is the big-endian 16-bit value at
-                            ' safetyrelayaddress, which sits one byte below emrbrakevaveaddress.
-                            ' l2 and l3 are built the same way at dooraddress and
-                            ' atcpresentationaddress. The buffer and variable names follow the
-                            ' read order, not the content; the address argument decides what each
-                            ' one holds.
-                            Dim l1 As Long = (breakint * 256) + masconint
-                            Dim l2 As Long = (atcpreint * 256) + atcfunint
-                            Dim l3 As Long = (safetyint * 256) + dooint
-                            Dim l4 As Long = doorearlyint
-                            Dim l5 As Long = breakreadint
+                            ' The addresses are named by the label that shows their value. The
+                            ' 16-bit values l1 (ATC予告), l2 (ATC現示) and l3 (speed) are big-endian:
+                            ' the named address holds the high byte, and the one after it, named
+                            ' with L, the low byte.
+                            Dim l1 As Long = (atcnoticeint * 256) + atcnoticeLint
+                            Dim l2 As Long = (atcpresentationint * 256) + atcpresentationLint
+                            Dim l3 As Long = (speedint * 256) + speedLint
+                            Dim l4 As Long = doorlampint
+                            Dim l5 As Long = led10int
                             Dim l6 As Long = trainfodefint
 
                             Label8.Text = l1
