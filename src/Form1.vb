@@ -352,20 +352,20 @@ Public Class Form1
                     ' The speed float sits 1991689 bytes past wnX, the signal byte 119 bytes after
                     ' that, and the 16-bit value at trainConnectsignaladdressB 19 bytes further
                     ' on.
-                    Dim breakeaddress As UInt64 = Convert.ToUInt64(wnX + 1991689)
-                    Dim trainConnectsignaladdress As UInt64 = breakeaddress + 119 'ATCロスト表示と車間計
+                    Dim speedaddress As UInt64 = Convert.ToUInt64(wnX + 1991689)
+                    Dim trainConnectsignaladdress As UInt64 = speedaddress + 119 'ATCロスト表示と車間計
                     Dim trainConnectsignaladdressB As UInt64 = trainConnectsignaladdress + 19 'B車連結
 
                     Dim hprocess As IntPtr = OpenProcess(PROCESS_VM_OPERATION Or PROCESS_VM_READ Or PROCESS_VM_WRITE, False, target)
                     If hprocess <> IntPtr.Zero Then
-                        Dim breakeraead(3) As Byte
+                        Dim speedread(3) As Byte
                         Dim trainConnectsignalB(1) As Byte
                         Dim trainConnectsignal(0) As Byte
-                        ReadProcessMemory(hprocess, breakeaddress, breakeraead, 4, IntPtr.Zero)
-                        Dim hex As String = BitConverter.ToString(breakeraead).Replace("-", String.Empty)
-                        Dim breakerint = CLng("&H" + hex)
+                        ReadProcessMemory(hprocess, speedaddress, speedread, 4, IntPtr.Zero)
+                        Dim hex As String = BitConverter.ToString(speedread).Replace("-", String.Empty)
+                        Dim speedint = CLng("&H" + hex)
 
-                        Dim breakerreal
+                        Dim speedreal
                         ' The four bytes are an IEEE 754 single-precision float stored most
                         ' significant byte first, read here as one big integer. Each band is one
                         ' exponent: the bound is the bit pattern of a power of two, and the
@@ -373,35 +373,35 @@ Public Class Form1
                         ' 0x42480000 = 1112014848 lands in the 32 band, and (1112014848 -
                         ' 1107296256) / 262144 + 32 = 50. Patterns below that of 1.0, including
                         ' 0.0, give 0.
-                        If breakerint >= 1132462080 Then
-                            breakerreal = (CLng(breakerint) - 1132462080) / 32768 + 256
-                        ElseIf (breakerint < 1132462080 And breakerint >= 1124073472) Then
-                            breakerreal = (CLng(breakerint) - 1124073472) / 65536 + 128
-                        ElseIf (breakerint < 1124073472 And breakerint >= 1115684864) Then
-                            breakerreal = (CLng(breakerint) - 1115684864) / 131072 + 64
-                        ElseIf (breakerint < 1115684864 And breakerint >= 1107296256) Then
-                            breakerreal = (CLng(breakerint) - 1107296256) / 262144 + 32
-                        ElseIf (breakerint < 1107296256 And breakerint >= 1098907648) Then
-                            breakerreal = (CLng(breakerint) - 1098907648) / 524288 + 16
-                        ElseIf (breakerint < 1098907648 And breakerint >= 1090519040) Then
-                            breakerreal = (CLng(breakerint) - 1090519040) / 1048576 + 8
-                        ElseIf (breakerint < 1090519040 And breakerint >= 1082130432) Then
-                            breakerreal = (CLng(breakerint) - 1082130432) / 2097152 + 4
-                        ElseIf (breakerint < 1082130432 And breakerint >= 1073741824) Then
-                            breakerreal = (CLng(breakerint) - 1073741824) / 4194304 + 2
-                        ElseIf (breakerint < 1073741824 And breakerint >= 1065353216) Then
-                            breakerreal = (CLng(breakerint) - 1065353216) / 8388608 + 1
+                        If speedint >= 1132462080 Then
+                            speedreal = (CLng(speedint) - 1132462080) / 32768 + 256
+                        ElseIf (speedint < 1132462080 And speedint >= 1124073472) Then
+                            speedreal = (CLng(speedint) - 1124073472) / 65536 + 128
+                        ElseIf (speedint < 1124073472 And speedint >= 1115684864) Then
+                            speedreal = (CLng(speedint) - 1115684864) / 131072 + 64
+                        ElseIf (speedint < 1115684864 And speedint >= 1107296256) Then
+                            speedreal = (CLng(speedint) - 1107296256) / 262144 + 32
+                        ElseIf (speedint < 1107296256 And speedint >= 1098907648) Then
+                            speedreal = (CLng(speedint) - 1098907648) / 524288 + 16
+                        ElseIf (speedint < 1098907648 And speedint >= 1090519040) Then
+                            speedreal = (CLng(speedint) - 1090519040) / 1048576 + 8
+                        ElseIf (speedint < 1090519040 And speedint >= 1082130432) Then
+                            speedreal = (CLng(speedint) - 1082130432) / 2097152 + 4
+                        ElseIf (speedint < 1082130432 And speedint >= 1073741824) Then
+                            speedreal = (CLng(speedint) - 1073741824) / 4194304 + 2
+                        ElseIf (speedint < 1073741824 And speedint >= 1065353216) Then
+                            speedreal = (CLng(speedint) - 1065353216) / 8388608 + 1
                         Else
-                            breakerreal = 0
+                            speedreal = 0
                         End If
 
 
-                        Label10.Text = breakerreal
+                        Label10.Text = speedreal
 
                         ReadProcessMemory(hprocess, trainConnectsignaladdressB, trainConnectsignalB, 2, IntPtr.Zero)
                         Dim trainConnectsignalBHex As String = BitConverter.ToString(trainConnectsignalB).Replace("-", String.Empty)
                         Dim trainConnectsignalBint = CLng("&H" + trainConnectsignalBHex)
-                        Dim trainintervalindicator = trainConnectsignalBint - breakerreal
+                        Dim trainintervalindicator = trainConnectsignalBint - speedreal
 
                         ReadProcessMemory(hprocess, trainConnectsignaladdress, trainConnectsignal, 1, IntPtr.Zero)
                         Dim trainConnectsignalHex As String = BitConverter.ToString(trainConnectsignal).Replace("-", String.Empty)
