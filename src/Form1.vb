@@ -352,7 +352,7 @@ Public Class Form1
                     ' The speed float sits 1991689 bytes past wnX, the signal byte 119 bytes after
                     ' that, and the 16-bit value at trainConnectsignaladdressB 19 bytes further
                     ' on.
-                    Dim speedaddress As UInt64 = Convert.ToUInt64(wnX + 1991689)
+                    Dim speedaddress As UInt64 = wnX + 1991689
                     Dim trainConnectsignaladdress As UInt64 = speedaddress + 119 'ATCロスト表示と車間計
                     Dim trainConnectsignaladdressB As UInt64 = trainConnectsignaladdress + 19 'B車連結
 
@@ -374,23 +374,23 @@ Public Class Form1
                         ' 1107296256) / 262144 + 32 = 50. Patterns below that of 1.0, including
                         ' 0.0, give 0.
                         If speedint >= 1132462080 Then
-                            speedreal = (CLng(speedint) - 1132462080) / 32768 + 256
+                            speedreal = (speedint - 1132462080) / 32768 + 256
                         ElseIf (speedint < 1132462080 And speedint >= 1124073472) Then
-                            speedreal = (CLng(speedint) - 1124073472) / 65536 + 128
+                            speedreal = (speedint - 1124073472) / 65536 + 128
                         ElseIf (speedint < 1124073472 And speedint >= 1115684864) Then
-                            speedreal = (CLng(speedint) - 1115684864) / 131072 + 64
+                            speedreal = (speedint - 1115684864) / 131072 + 64
                         ElseIf (speedint < 1115684864 And speedint >= 1107296256) Then
-                            speedreal = (CLng(speedint) - 1107296256) / 262144 + 32
+                            speedreal = (speedint - 1107296256) / 262144 + 32
                         ElseIf (speedint < 1107296256 And speedint >= 1098907648) Then
-                            speedreal = (CLng(speedint) - 1098907648) / 524288 + 16
+                            speedreal = (speedint - 1098907648) / 524288 + 16
                         ElseIf (speedint < 1098907648 And speedint >= 1090519040) Then
-                            speedreal = (CLng(speedint) - 1090519040) / 1048576 + 8
+                            speedreal = (speedint - 1090519040) / 1048576 + 8
                         ElseIf (speedint < 1090519040 And speedint >= 1082130432) Then
-                            speedreal = (CLng(speedint) - 1082130432) / 2097152 + 4
+                            speedreal = (speedint - 1082130432) / 2097152 + 4
                         ElseIf (speedint < 1082130432 And speedint >= 1073741824) Then
-                            speedreal = (CLng(speedint) - 1073741824) / 4194304 + 2
+                            speedreal = (speedint - 1073741824) / 4194304 + 2
                         ElseIf (speedint < 1073741824 And speedint >= 1065353216) Then
-                            speedreal = (CLng(speedint) - 1065353216) / 8388608 + 1
+                            speedreal = (speedint - 1065353216) / 8388608 + 1
                         Else
                             speedreal = 0
                         End If
@@ -599,7 +599,7 @@ Public Class Form1
 
                     trainintervalcontrollwari = Int(trainintervalcontroll / 256)
 
-                    trainintervalcontrollnokori = trainintervalcontroll - Int(trainintervalcontrollwari * 256)
+                    trainintervalcontrollnokori = trainintervalcontroll - trainintervalcontrollwari * 256
 
                     If Int(Label105.Text) > 999 Then
                         trainintervalcontrollwari = 255
@@ -638,7 +638,7 @@ Public Class Form1
 
                     trainintervalcontrollwarib = Int(trainintervalcontrollb / 256)
 
-                    trainintervalcontrollnokorib = trainintervalcontrollb - Int(trainintervalcontrollwarib * 256)
+                    trainintervalcontrollnokorib = trainintervalcontrollb - trainintervalcontrollwarib * 256
 
                     If Int(Label10.Text) > 999 Then
                         trainintervalcontrollwarib = 255
