@@ -168,13 +168,9 @@ Public Class Form1
                                 ' Label89 holds the controller report as hex. BitConverter over
                                 ' the whole 6-byte buffer always gives 12 digits, so these
                                 ' Substring calls stay in range once the label is no longer "-".
-                                ' Only word1 and word2 are used.
+                                ' word1 is the brake lever and word2 the power lever.
                                 Dim word1 As String = Label89.Text.Substring(0, 2)
                                 Dim word2 As String = Label89.Text.Substring(2, 2)
-                                Dim word3 As String = Label89.Text.Substring(4, 2)
-                                Dim word4 As String = Label89.Text.Substring(6, 2)
-                                Dim word5 As String = Label89.Text.Substring(8, 2)
-                                Dim word6 As String = Label89.Text.Substring(10, 2)
 
                                 ' Brake codes rise by about 0x1C per notch and map to notches
                                 ' 0..8. Any code not listed, other than "FF", leaves brakecontrol
@@ -433,10 +429,6 @@ Public Class Form1
                         Else
                             Dim word1 As String = Label89.Text.Substring(0, 2)
                             Dim word2 As String = Label89.Text.Substring(2, 2)
-                            Dim word3 As String = Label89.Text.Substring(4, 2)
-                            Dim word4 As String = Label89.Text.Substring(6, 2)
-                            Dim word5 As String = Label89.Text.Substring(8, 2)
-                            Dim word6 As String = Label89.Text.Substring(10, 2)
 
                             If word1 = "FF" Then
                             ElseIf word1 = "1C" Then
