@@ -22,10 +22,10 @@ Public Class Form1
     Private Declare Function WriteProcessMemory2 Lib "kernel32" Alias "WriteProcessMemory" (ByVal hProcess As Integer, ByVal lpBaseAddress As Long, ByRef lpBuffer As Single, ByVal nSize As Integer, ByRef lpNumberOfBytesWritten As Integer) As Single
     Private Declare Function WriteProcessMemory3 Lib "kernel32" Alias "WriteProcessMemory" (ByVal hProcess As Integer, ByVal lpBaseAddress As Long, ByRef lpBuffer As Long, ByVal nSize As Integer, ByRef lpNumberOfBytesWritten As Integer) As Long
 
-    Dim wooperlooper
+    Dim exchangestate
     Dim timememory
     Dim framememory
-    Dim flowbreaker As Integer
+    Dim overflowcount As Integer
     Dim shakelimitLeft As Integer
     Dim shakelimitRight As Integer
     Dim masconcontrol As Integer
@@ -545,10 +545,10 @@ Public Class Form1
             ' This Static flag is shared by every worker thread of this form. A thread that finds
             ' it set skips the USB exchange, so overlapping ticks do nothing while one exchange is
             ' under way.
-            Static g As Boolean = False
-            If g = False Then
-                g = True
-                wooperlooper = "1"
+            Static busy As Boolean = False
+            If busy = False Then
+                busy = True
+                exchangestate = "1"
 
                 Dim ec As LibUsbDotNet.Main.ErrorCode = LibUsbDotNet.Main.ErrorCode.None
 
@@ -600,11 +600,11 @@ Public Class Form1
 
                     If trainintervalcontrollnokori > 255 Then
                         trainintervalcontrollnokori = 255
-                        flowbreaker = flowbreaker + 1
+                        overflowcount = overflowcount + 1
                     End If
                     If trainintervalcontrollwari > 255 Then
                         trainintervalcontrollwari = 255
-                        flowbreaker = flowbreaker + 1
+                        overflowcount = overflowcount + 1
                     End If
 
                     Dim trainintervalindicator
@@ -615,7 +615,7 @@ Public Class Form1
 
                     If trainintervalindicator > 22 Then
                         trainintervalindicator = 22
-                        flowbreaker = flowbreaker + 1
+                        overflowcount = overflowcount + 1
                     End If
 
 
@@ -640,11 +640,11 @@ Public Class Form1
 
                     If trainintervalcontrollnokorib > 255 Then
                         trainintervalcontrollnokorib = 255
-                        flowbreaker = flowbreaker + 1
+                        overflowcount = overflowcount + 1
                     End If
                     If trainintervalcontrollwarib > 255 Then
                         trainintervalcontrollwarib = 255
-                        flowbreaker = flowbreaker + 1
+                        overflowcount = overflowcount + 1
                     End If
 
                     ' Label13 is sent with 128 added while the door lamp is lit, so 5 becomes 133.
@@ -660,7 +660,7 @@ Public Class Form1
                     End If
                     If atcL > 138 Then
                         atcL = 128
-                        flowbreaker = flowbreaker + 1
+                        overflowcount = overflowcount + 1
                     End If
                     ' Report layout: two zero bytes, then the lamp and Label13 byte, the speed
                     ' bar, speed BCD low and high, and Label105 BCD low and high. The reset report
@@ -708,8 +708,8 @@ Public Class Form1
                               End If
                           End If
                       End Sub)
-            g = False
-            wooperlooper = "0"
+            busy = False
+            exchangestate = "0"
         Catch ex As System.ComponentModel.Win32Exception
 
             Thread.Sleep(200)
